@@ -1,0 +1,20 @@
+Imports Autodesk.Revit.UI
+
+Module modKerVariables
+
+#Region "Fonction de définition des paramètres"
+
+    Public Function kerVariablesAppPath() As String
+        Return pathAPPDATA & "\Dalrerel"
+    End Function
+
+    Public Function kerVariablesAppNom() As String
+        Return "Dalrerel"
+    End Function
+
+    Public Function kerVariablesAppVersion() As String
+        Return "2.17.07.08"
+    End Function
+#End Region
+
+End Module
