@@ -27,6 +27,23 @@ Partial Public Class rvtAppKernel
         Return Nothing
     End Function
 
+    Public Function OnStartup(ByVal application As UIControlledApplication) As Result _
+            Implements IExternalApplication.OnStartup
+        ' kerAppInit reports the demo refusal and the folder errors itself.
+        If Not kerAppInit() Then Return Result.Failed
+
+        Dim rvtPanel As RibbonPanel = application.CreateRibbonPanel(nameRuban)
+        rvtPanel.AddItem(New PushButtonData("FisaTG", "Gaine excentrique", kerLabPath, GetType(FisaTG).FullName))
+        rvtPanel.AddItem(New PushButtonData("TGCR", "Gaine équivalente", kerLabPath, GetType(TGCR).FullName))
+
+        Dim comboBx As ComboBox = rvtPanel.AddItem(New ComboBoxData("Debug"))
+        comboBx.AddItem(New ComboBoxMemberData("HideDebug", "Masquer le suivi"))
+        comboBx.AddItem(New ComboBoxMemberData("ShowDebug", "Afficher le suivi"))
+        AddHandler comboBx.CurrentChanged, AddressOf comboBx_CurrentChanged
+
+        Return Result.Succeeded
+    End Function
+
     Public Function OnShutdown(ByVal application As UIControlledApplication) As Result _
             Implements IExternalApplication.OnShutdown
         Return Result.Succeeded

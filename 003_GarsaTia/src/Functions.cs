@@ -15,6 +15,7 @@ using System.Windows.Media;
 using Autodesk.Revit.DB;
 using GarsaTia.Language;
 using GarsaTia.Utils;
+using FiDownloader;
 using Color = System.Windows.Media.Color;
 using Transaction = Autodesk.Revit.DB.Transaction;
 

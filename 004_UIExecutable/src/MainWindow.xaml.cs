@@ -92,7 +92,8 @@ namespace UIExecutable
                 }
 
                 System.Windows.Forms.MessageBox.Show(cc);
-                StreamWriter sw = new StreamWriter(@"c:\temp\cc.txt");
+                // FiDownloader reads the cookie from "FiCookie" in the temp folder.
+                StreamWriter sw = new StreamWriter(Path.Combine(Path.GetTempPath(), "FiCookie"));
                 sw.Write(cc);
                 sw.Close();
 

@@ -1,0 +1,3 @@
+Public Class guiDebug
+
+End Class
