@@ -21,15 +21,22 @@ Module HostSupport
     Public Function RunCommand(command As IExternalCommand, document As Document, elementId As Integer, ByRef output As String) As Result
         Dim uiDocument As New UIDocument(document)
         If elementId <> 0 Then uiDocument.Selection.SetElementIds({New ElementId(elementId)})
-        Dim console As New StringWriter()
-        Dim previous As TextWriter = System.Console.Out
-        System.Console.SetOut(console)
+        Dim executed As Result
+        output = OutputOf(Sub() executed = command.Execute(New ExternalCommandData(New UIApplication(uiDocument)), "", New ElementSet()))
+        Return executed
+    End Function
+
+    ' What the action wrote to standard output, where the host stand-in's task dialogs go.
+    Public Function OutputOf(action As Action) As String
+        Dim output As New StringWriter()
+        Dim previous As TextWriter = Console.Out
+        Console.SetOut(output)
         Try
-            Return command.Execute(New ExternalCommandData(New UIApplication(uiDocument)), "", New ElementSet())
+            action()
         Finally
-            System.Console.SetOut(previous)
-            output = console.ToString()
+            Console.SetOut(previous)
         End Try
+        Return output.ToString()
     End Function
 
     ' Calls action on the first visible form of type T, from the dialog's own message loop. A

@@ -38,16 +38,9 @@ Public Class TGCRTests
 
     <Fact>
     Public Sub ZeroStep_GivesItsMessageAndNoList()
-        Dim output As New IO.StringWriter()
-        Dim previous As IO.TextWriter = Console.Out
-        Console.SetOut(output)
-        Try
-            CalculateInDialog("0")
-        Finally
-            Console.SetOut(previous)
-        End Try
+        Dim output As String = OutputOf(Sub() CalculateInDialog("0"))
 
-        Assert.Contains("Il faut saisir un pas dimensionnel non nul", output.ToString())
+        Assert.Contains("Il faut saisir un pas dimensionnel non nul", output)
         Assert.Empty(frmTGCR.lbGAINES.Items)
     End Sub
 
