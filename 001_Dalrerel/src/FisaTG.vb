@@ -49,6 +49,7 @@ Public Class FisaTG
             frmMsg.TextBox1.Text = "Il faut sélectionner la transformation" & vbCrLf _
                 & "(l'entité sélectionnée n'est pas une famille externe)"
             frmMsg.ShowDialog()
+            frmMsg.Dispose()
             Return Result.Failed
         End If
 
@@ -344,8 +345,8 @@ Public Class FisaTG
                     'Transformation Circulaire Circulaire
 
                     'Ecriture du parametre DIAMETRE2 a partir de la textbox
-                    valDouble = Convert.ToDouble(frmFisaTG.txtDiametreConnecteur2.Text) / 304.8
                     Try
+                        valDouble = Convert.ToDouble(frmFisaTG.txtDiametreConnecteur2.Text) / 304.8
                         kerGetParameter(rvtElt, "Gaine.Diametre.Connecteur2").Set(valDouble)
                     Catch ex As Exception
                         TaskDialog.Show("Dalrerel", "Erreur lors de l'écriture du paramétre DIAMETRE 2" & vbCr & ex.Message)
@@ -354,8 +355,8 @@ Public Class FisaTG
                 Case "RC"
                     'Transformation Rectangulaire Circulaire
                     'Ecriture du parametre DIAMETRE2 a partir de la textbox
-                    valDouble = Convert.ToDouble(frmFisaTG.txtDiametreConnecteur2.Text) / 304.8
                     Try
+                        valDouble = Convert.ToDouble(frmFisaTG.txtDiametreConnecteur2.Text) / 304.8
                         kerGetParameter(rvtElt, "Gaine.Diametre.Connecteur2").Set(valDouble)
                     Catch ex As Exception
                         TaskDialog.Show("Dalrerel", "Erreur lors de l'écriture du paramétre DIAMETRE 2" & vbCr & ex.Message)
@@ -364,16 +365,16 @@ Public Class FisaTG
                 Case "RR"
                     'Transformation Rectangulaire Rectangulaire
                     'Ecriture du parametre LARGEUR2 a partir de la textbox
-                    valDouble = Convert.ToDouble(frmFisaTG.txtLargeurConnecteur2.Text) / 304.8
                     Try
+                        valDouble = Convert.ToDouble(frmFisaTG.txtLargeurConnecteur2.Text) / 304.8
                         kerGetParameter(rvtElt, "Gaine.Largeur.Connecteur2").Set(valDouble)
                     Catch ex As Exception
                         TaskDialog.Show("Dalrerel", "Erreur lors de l'écriture du paramétre LARGEUR 2" & vbCr & ex.Message)
                     End Try
 
                     'Ecriture du parametre HAUTEUR2 a partir de la textbox
-                    valDouble = Convert.ToDouble(frmFisaTG.txtHauteurConnecteur2.Text) / 304.8
                     Try
+                        valDouble = Convert.ToDouble(frmFisaTG.txtHauteurConnecteur2.Text) / 304.8
                         kerGetParameter(rvtElt, "Gaine.Hauteur.Connecteur2").Set(valDouble)
                     Catch ex As Exception
                         TaskDialog.Show("Dalrerel", "Erreur lors de l'écriture du paramétre Hauteur 2" & vbCr & ex.Message)
@@ -386,34 +387,34 @@ Public Class FisaTG
             End Select
 
             'Ecriture du parametre DECALAGE PLAN a partir de la textbox
-            valDouble = Convert.ToDouble(frmFisaTG.txtDecalagePlan.Text) / 304.8
-            ' Each Set is guarded on its own. A failed write only shows a message, and the other
-            ' writes are still committed.
+            ' Each conversion and Set is guarded on its own. A box that is not a number or a failed
+            ' write only shows a message, and the other writes are still committed.
             Try
+                valDouble = Convert.ToDouble(frmFisaTG.txtDecalagePlan.Text) / 304.8
                 kerGetParameter(rvtElt, "Decalage Plan.Distance").Set(valDouble)
             Catch ex As Exception
                 TaskDialog.Show("Dalrerel", "Erreur lors de l'écriture du paramétre DECALAGE PLAN" & vbCr & ex.Message)
             End Try
 
             'Ecriture du parametre DECALAGE ELEVATION a partir de la textbox
-            valDouble = Convert.ToDouble(frmFisaTG.txtDecalageElevation.Text) / 304.8
             Try
+                valDouble = Convert.ToDouble(frmFisaTG.txtDecalageElevation.Text) / 304.8
                 kerGetParameter(rvtElt, "Decalage Elevation.Distance").Set(valDouble)
             Catch ex As Exception
                 TaskDialog.Show("Dalrerel", "Erreur lors de l'écriture du paramétre DECALAGE ELEVATION" & vbCr & ex.Message)
             End Try
 
             'Ecriture du parametre SYMBOLE DE SENS a partir de la textbox
-            valDouble = Convert.ToDouble(frmFisaTG.txtSymbolePlan.Text) / 304.8
             Try
+                valDouble = Convert.ToDouble(frmFisaTG.txtSymbolePlan.Text) / 304.8
                 kerGetParameter(rvtElt, "Symbole Sens.Decalage Plan").Set(valDouble)
             Catch ex As Exception
                 TaskDialog.Show("Dalrerel", "Erreur lors de l'écriture du paramétre SYMBOLE PLAN" & vbCr & ex.Message)
             End Try
 
             'Ecriture du parametre LONGUEUR a partit de la textbox
-            valDouble = Convert.ToDouble(frmFisaTG.txtLongueur1.Text) / 304.8
             Try
+                valDouble = Convert.ToDouble(frmFisaTG.txtLongueur1.Text) / 304.8
                 kerGetParameter(rvtElt, "Gaine.Transformation.Longueur").Set(valDouble)
             Catch ex As Exception
                 TaskDialog.Show("Dalrerel", "Erreur lors de l'écriture du paramétre Longueur" & vbCr & ex.Message)

@@ -22,7 +22,7 @@ Public Class guiTGCR
             Exit Sub
         End If
 
-        For h = 50 To CDbl(txtDiametre.Text) - pas Step pas
+        For h = 50 To Val(txtDiametre.Text) - pas Step pas
             ' Widths stop at height times ratio: with ratio 3 and h = 100, up to 300.
             For l = 50 To h * Val(txtRatio.Text) Step pas
                 If (cbModeChesy.Checked = True) Then

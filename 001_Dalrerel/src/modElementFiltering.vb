@@ -71,7 +71,12 @@ Module modElementFiltering
         ' show result in a TaskDialog.
         TaskDialog.Show("duct", allDuctInstAnceFilteredElementCollector.Count)
         For Each dut As Mechanical.Duct In allDuctInstAnceFilteredElementCollector
-            TaskDialog.Show("list", dut.Diameter.ToString)
+            ' Only a round duct has a diameter: reading it on a rectangular or oval duct throws.
+            Try
+                TaskDialog.Show("list", dut.Diameter.ToString)
+            Catch ex As Exception
+                TaskDialog.Show("list", "Erreur lors de la lecture du diamètre" & vbCr & ex.Message)
+            End Try
         Next
     End Sub
 

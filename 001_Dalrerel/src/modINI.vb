@@ -20,7 +20,7 @@ Module modINI
      Alias "WritePrivateProfileStringA" (ByVal lpApplicationName As String, _
        ByVal lpKeyName As String, _
        ByVal lpString As String, _
-       ByVal lpFileName As String) As Long
+       ByVal lpFileName As String) As Integer
 
 
     'To retrieve Sections from ini file. Also kernel32.dll is used
@@ -87,7 +87,8 @@ Module modINI
             fichier = kerVariablesAppPath() & "\ini\" & file & ".ini"
         End If
 
-        WritePrivateProfileString(Entete, Variable, Valeur, fichier)
+        ' The API gives 0 when the value could not be written, e.g. to a read-only file.
+        If WritePrivateProfileString(Entete, Variable, Valeur, fichier) = 0 Then Return False
 
         Return True
 
@@ -105,7 +106,7 @@ Module modINI
 
         ' A Nothing value deletes the key; when Variable is omitted it is Nothing too, and the
         ' whole section is deleted.
-        WritePrivateProfileString(Entete, Variable, Nothing, fichier)
+        If WritePrivateProfileString(Entete, Variable, Nothing, fichier) = 0 Then Return False
 
         Return True
 
@@ -124,7 +125,7 @@ Module modINI
         Dim allData() As Byte
         Dim allDataString As String
         Dim retVal As Integer
-        Dim encod As ASCIIEncoding
+        Dim encod As Encoding
         Dim begin As Integer = 0
 
         If Right(file, 3) = "ini" Then
@@ -145,7 +146,8 @@ Module modINI
             GoTo Salir
         End Try
 
-        encod = New System.Text.ASCIIEncoding
+        ' The "A" API writes the names in the system's ANSI code page.
+        encod = System.Text.Encoding.Default
 
         If retVal > 0 Then
             ' The whole buffer is decoded, so its unused zero bytes become null characters too.

@@ -28,6 +28,7 @@ Module modKerFamily
             Try
                 type_name = elem.Parameter(BuiltInParameter.SYMBOL_FAMILY_NAME_PARAM).AsString()
             Catch ex As Exception
+                type_name = ""
                 TaskDialog.Show("ListFamilyType", "Erreur lors de la lecture du paramétre de type" & vbCr & ex.Message)
             End Try
 

@@ -149,9 +149,9 @@ Module modKerFile
     '- 25-11-2015 : première version
     '- 12-10-2018 : gérer l'exception
     '-------------------------------------------------------------------------------
-    Public Function kerFileSizeDirectory(ByVal chemin As String) As Integer
+    Public Function kerFileSizeDirectory(ByVal chemin As String) As Long
 
-        Dim longueur As Integer
+        Dim longueur As Long
 
         Try
             Dim monDossier As New DirectoryInfo(chemin)

@@ -49,4 +49,29 @@ Public Class AppTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub DuctList_GoesPastARectangularDuct()
+        Dim output As String = OutputOf(Sub() ListInstanceDuct(OpenModel()))
+
+        Assert.Contains("TaskDialog: duct | 2", output)
+        Assert.Contains("Erreur lors de la lecture du diamètre", output)
+    End Sub
+
+    <Fact>
+    Public Sub FolderSize_CountsPastTwoGigabytes()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(Path.Combine(folder, "sub"))
+        Try
+            ' A sparse file: its length counts, and it takes no room on the disk.
+            Using big As New FileStream(Path.Combine(folder, "sub", "big.bin"), FileMode.Create)
+                big.SetLength(3L * 1024 * 1024 * 1024)
+            End Using
+            File.WriteAllText(Path.Combine(folder, "a.txt"), "abc")
+
+            Assert.Equal(3L * 1024 * 1024 * 1024 + 3, kerFileSizeDirectory(folder))
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
 End Class

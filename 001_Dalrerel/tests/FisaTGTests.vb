@@ -49,6 +49,25 @@ Public Class FisaTGTests
     End Sub
 
     <Fact>
+    Public Sub EmptyBox_ShowsItsMessageAndWritesTheOtherValues()
+        Dim document As Document = OpenModel()
+        Dim output As String = ""
+        WhenShown(Of guiFisaTG)(
+            Sub(form)
+                form.txtDecalagePlan.Text = ""
+                form.txtLongueur1.Text = "400"
+                form.buValider.PerformClick()
+            End Sub)
+
+        Assert.Equal(Result.Succeeded, RunCommand(New FisaTG(), document, 101, output))
+        Rethrow()
+
+        Assert.Contains("Erreur lors de l'écriture du paramétre DECALAGE PLAN", output)
+        Assert.Equal(50 / 304.8, ValueOf(document, 101, "Decalage Plan.Distance").AsDouble(), 9)
+        Assert.Equal(400 / 304.8, ValueOf(document, 101, "Gaine.Transformation.Longueur").AsDouble(), 9)
+    End Sub
+
+    <Fact>
     Public Sub Cancel_WritesNothing()
         Dim document As Document = OpenModel()
         WhenShown(Of guiFisaTG)(

@@ -6,17 +6,17 @@ Public Class TGCRTests
 
     ' 250 mm round, 5 % tolerance, 50 mm step, ratio 3: by hand, ASHRAE gives 400 x 150
     ' (1.3 (h l)^(5/8) / (h + l)^(1/4) = 260.1) and CHESY 350 x 200 (2 h l / (h + l) = 254.5).
-    Private Sub Calculate(form As guiTGCR, pas As String)
-        form.txtDiametre.Text = "250"
+    Private Sub Calculate(form As guiTGCR, pas As String, Optional diametre As String = "250")
+        form.txtDiametre.Text = diametre
         form.cbTolerance.SelectedItem = "5"
         form.txtPas.Text = pas
         form.buCalcul.PerformClick()
     End Sub
 
-    Private Sub CalculateInDialog(pas As String)
+    Private Sub CalculateInDialog(pas As String, Optional diametre As String = "250")
         WhenShown(Of guiTGCR)(
             Sub(form)
-                Calculate(form, pas)
+                Calculate(form, pas, diametre)
                 form.Undo.PerformClick()
             End Sub)
         frmTGCR.ShowDialog()
@@ -36,11 +36,13 @@ Public Class TGCRTests
         Assert.Equal({150.0, 200.0}, dblHauteurTGCR.Take(2))
     End Sub
 
-    <Fact>
-    Public Sub ZeroStep_GivesItsMessageAndNoList()
-        Dim output As String = OutputOf(Sub() CalculateInDialog("0"))
+    <Theory>
+    <InlineData("0", "250", "Il faut saisir un pas dimensionnel non nul")>
+    <InlineData("50", "", "")>
+    Public Sub ZeroStepOrNoDiameter_GivesNoList(pas As String, diametre As String, message As String)
+        Dim output As String = OutputOf(Sub() CalculateInDialog(pas, diametre))
 
-        Assert.Contains("Il faut saisir un pas dimensionnel non nul", output)
+        Assert.Contains(message, output)
         Assert.Empty(frmTGCR.lbGAINES.Items)
     End Sub
 

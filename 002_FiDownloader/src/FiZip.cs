@@ -174,10 +174,9 @@ namespace FiDownloader
                     // already been created above.
                     if (String.IsNullOrEmpty(entry.FileName) == false)
                     {
-                        // Extract is given the full entry path as its base directory, so the
-                        // entry's own relative name is appended once more under it; the second
-                        // check above covers that combined path.
-                        entry.Extract(entryPathWithCorrectSeparators, ExtractExistingFileAction.OverwriteSilently);
+                        // Extract appends the entry's own relative name to the extraction folder,
+                        // so the file lands at entryPathWithCorrectSeparators.
+                        entry.Extract(m_sPathExtractFolder, ExtractExistingFileAction.OverwriteSilently);
                     }
 
                 }

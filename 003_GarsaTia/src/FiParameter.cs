@@ -127,7 +127,7 @@ namespace GarsaTia
                 {
                     // Double value in square meters.
                     double d = RvtFunctions.ConvertFromInternalRevitUnits(ValueRvtUnit, DisplayUnitType.DUT_SQUARE_METERS, dPrecision);
-                    if (Double.NaN != d)
+                    if (!Double.IsNaN(d))
                     {
                         s = Convert.ToString(d);
                     }
@@ -135,7 +135,7 @@ namespace GarsaTia
                 else if (Type == ParameterType.Volume)
                 {
                     double d = RvtFunctions.ConvertFromInternalRevitUnits(ValueRvtUnit, DisplayUnitType.DUT_CUBIC_METERS, dPrecision);
-                    if (Double.NaN != d)
+                    if (!Double.IsNaN(d))
                     {
                         s = Convert.ToString(d);
                     }
@@ -143,7 +143,7 @@ namespace GarsaTia
                 else if (Type == ParameterType.Length || Type == ParameterType.HVACDuctSize || Type == ParameterType.HVACDuctInsulationThickness || Type == ParameterType.HVACRoughness || Type == ParameterType.HVACDuctLiningThickness || Type == ParameterType.PipeSize || Type == ParameterType.PipingRoughness)
                 {
                     double d = RvtFunctions.ConvertFromInternalRevitUnits(ValueRvtUnit, DisplayUnitType.DUT_MILLIMETERS, dPrecision);
-                    if (Double.NaN != d)
+                    if (!Double.IsNaN(d))
                     {
                         s = Convert.ToString(d);
                     }
@@ -152,7 +152,7 @@ namespace GarsaTia
                 {
                     // Double value in degrees:
                     double d = RvtFunctions.ConvertFromInternalRevitUnits(ValueRvtUnit, DisplayUnitType.DUT_DECIMAL_DEGREES, dPrecision);
-                    if (Double.NaN != d)
+                    if (!Double.IsNaN(d))
                     {
                         s = Convert.ToString(d);
                     }
@@ -160,7 +160,7 @@ namespace GarsaTia
                 else if (Type == ParameterType.PipingPressure || Type == ParameterType.HVACPressure)
                 {
                     double d = RvtFunctions.ConvertFromInternalRevitUnits(ValueRvtUnit, DisplayUnitType.DUT_PASCALS, dPrecision);
-                    if (Double.NaN != d)
+                    if (!Double.IsNaN(d))
                     {
                         s = Convert.ToString(d);
                     }
@@ -168,7 +168,7 @@ namespace GarsaTia
                 else if (Type == ParameterType.PipingFlow || Type == ParameterType.HVACAirflow)
                 {
                     double d = RvtFunctions.ConvertFromInternalRevitUnits(ValueRvtUnit, DisplayUnitType.DUT_CUBIC_METERS_PER_HOUR, dPrecision);
-                    if (Double.NaN != d)
+                    if (!Double.IsNaN(d))
                     {
                         s = Convert.ToString(d);
                     }
@@ -176,7 +176,7 @@ namespace GarsaTia
                 else if (Type == ParameterType.HVACVelocity || Type == ParameterType.PipingVelocity)
                 {
                     double d = RvtFunctions.ConvertFromInternalRevitUnits(ValueRvtUnit, DisplayUnitType.DUT_METERS_PER_SECOND, dPrecision);
-                    if (Double.NaN != d)
+                    if (!Double.IsNaN(d))
                     {
                         s = Convert.ToString(d);
                     }
@@ -184,7 +184,7 @@ namespace GarsaTia
                 else if (Type == ParameterType.HVACFriction || Type == ParameterType.PipingFriction)
                 {
                     double d = RvtFunctions.ConvertFromInternalRevitUnits(ValueRvtUnit, DisplayUnitType.DUT_PASCALS_PER_METER, dPrecision);
-                    if (Double.NaN != d)
+                    if (!Double.IsNaN(d))
                     {
                         s = Convert.ToString(d);
                     }

@@ -150,9 +150,12 @@ namespace GarsaTia
                     //Time how long it takes to download the file.
                     var webClient = new WebClient();
                     var start = DateTime.Now;
+                    string sTempFile = Path.GetTempFileName();
                     webClient.DownloadFile("http://ajax.googleapis.com/ajax/libs/jquery/1.8.3/jquery.js",
-                        Path.GetTempFileName());
+                        sTempFile);
                     var stop = DateTime.Now;
+                    webClient.Dispose();
+                    File.Delete(sTempFile);
                     double_array[i] = Math.Round(size / (stop - start).TotalSeconds);
                 }
 
@@ -233,9 +236,9 @@ namespace GarsaTia
                 {
                     if (oneLg.ID.ToUpper().Equals(_ID.ToUpper()))
                     {
-                        // Only a UI culture written exactly "en" picks English, so "en-US" gets
-                        // French. An empty English label also falls back to French.
-                        if (Thread.CurrentThread.CurrentUICulture.ToString().ToUpper().Equals("EN"))
+                        // Any English UI culture, "en" or "en-US", picks English. An empty English
+                        // label falls back to French.
+                        if (Thread.CurrentThread.CurrentUICulture.TwoLetterISOLanguageName.ToUpper().Equals("EN"))
                         {
                             if (!string.IsNullOrEmpty(oneLg.NomEn))
                                 return oneLg.NomEn;
@@ -309,10 +312,17 @@ namespace GarsaTia
                 proc.StartInfo.Arguments = sArgument;
 
                 // proc.Start runs on a separate thread, so the caller does not wait for the
-                // launch.
+                // launch. A failed launch is reported from that thread.
                 Thread Stwn2 = new Thread(delegate ()
                 {
-                    proc.Start();
+                    try
+                    {
+                        proc.Start();
+                    }
+                    catch (Exception e)
+                    {
+                        FiLog.StaticMessage(e, 1);
+                    }
                 });
                 Stwn2.Start();
             }
@@ -404,17 +414,17 @@ namespace GarsaTia
             string sResult = sInputString;
             if (!string.IsNullOrEmpty(sResult))
             {
-                // Each "+" folds a run of accented letters into one letter, so "éè" becomes a
-                // single "e". Only the lowercase forms listed are replaced, and upper-case
-                // accented letters pass through.
-                sResult = Regex.Replace(sResult, "(à|á|ä|â|ã|å)+", "a");
-                sResult = Regex.Replace(sResult, "(é|è|ê|ë)+", "e");
-                sResult = Regex.Replace(sResult, "(ì|í|ï|î)+", "i");
-                sResult = Regex.Replace(sResult, "(ò|ó|ö|ô)+", "o");
-                sResult = Regex.Replace(sResult, "(ü|û|ù|ú)+", "u");
-                sResult = Regex.Replace(sResult, "(ÿ|ý)+", "y");
-                sResult = Regex.Replace(sResult, "(ç)+", "c");
-                sResult = Regex.Replace(sResult, "(ñ)+", "n");
+                // Each accented letter becomes one letter, so "éè" becomes "ee". Only the
+                // lowercase forms listed are replaced, and upper-case accented letters pass
+                // through.
+                sResult = Regex.Replace(sResult, "(à|á|ä|â|ã|å)", "a");
+                sResult = Regex.Replace(sResult, "(é|è|ê|ë)", "e");
+                sResult = Regex.Replace(sResult, "(ì|í|ï|î)", "i");
+                sResult = Regex.Replace(sResult, "(ò|ó|ö|ô)", "o");
+                sResult = Regex.Replace(sResult, "(ü|û|ù|ú)", "u");
+                sResult = Regex.Replace(sResult, "(ÿ|ý)", "y");
+                sResult = Regex.Replace(sResult, "(ç)", "c");
+                sResult = Regex.Replace(sResult, "(ñ)", "n");
                 // "Φ100" becomes "Dia100". The replacement is three letters, not one.
                 sResult = Regex.Replace(sResult, "(Φ|ø)+", "Dia");
                 // "m³" becomes "m3" and "m²" becomes "m2".
@@ -723,9 +733,12 @@ namespace GarsaTia
         public static string GetRelativePath2(string workingDirectory, string fullPath)
         {
             string relativePath = string.Empty;
-            // The prefix test is plain text and case-sensitive. The +1 skips the separator after
-            // the folder, so "C:\a" and "C:\a\b\c.txt" give "b\c.txt".
-            if (fullPath.StartsWith(workingDirectory))
+            // The prefix test is plain text and case-sensitive, and a separator must follow the
+            // folder, so "C:\a" is no prefix of "C:\ab\c.txt". The +1 skips that separator, so
+            // "C:\a" and "C:\a\b\c.txt" give "b\c.txt". The folder itself gives an empty path.
+            if (fullPath == workingDirectory)
+                return string.Empty;
+            if (fullPath.StartsWith(workingDirectory + @"\") || fullPath.StartsWith(workingDirectory + "/"))
                 return fullPath.Substring(workingDirectory.Length + 1);
 
             // ':' is a split character too, so the first segment is the drive letter. Paths on

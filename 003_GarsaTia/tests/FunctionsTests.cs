@@ -82,7 +82,7 @@ namespace GarsaTia.Tests
                 Thread.CurrentThread.CurrentUICulture = new CultureInfo("fr-FR");
                 Assert.Equal("Valider", Functions.GetLanguageString("bt_ok"));
                 Assert.Equal("INCONNU BT_X", Functions.GetLanguageString("BT_X"));
-                Thread.CurrentThread.CurrentUICulture = new CultureInfo("en");
+                Thread.CurrentThread.CurrentUICulture = new CultureInfo("en-US");
                 Assert.Equal("Apply", Functions.GetLanguageString("BT_OK"));
                 Assert.Equal("Annuler", Functions.GetLanguageString("BT_NO"));
             }
@@ -126,12 +126,14 @@ namespace GarsaTia.Tests
             Assert.Equal(@"..\c\d.txt", Functions.GetRelativePath2(@"C:\a\b", @"C:\a\c\d.txt"));
             Assert.Equal(@"b\c.txt", Functions.GetRelativePath2(@"C:\a", @"C:\a\b\c.txt"));
             Assert.Equal(@"D:\a\c.txt", Functions.GetRelativePath2(@"C:\a", @"D:\a\c.txt"));
+            Assert.Equal(@"..\ab\c.txt", Functions.GetRelativePath2(@"C:\a", @"C:\ab\c.txt"));
+            Assert.Equal("", Functions.GetRelativePath2(@"C:\a", @"C:\a"));
         }
 
         [Fact]
         public void Texts_AreFormattedForTheUser()
         {
-            Assert.Equal("ea c Dia100 m3 m2 É", Functions.RemoveAccent("éèà ç Φ100 m³ m² É"));
+            Assert.Equal("eea c Dia100 m3 m2 É", Functions.RemoveAccent("éèà ç Φ100 m³ m² É"));
             Assert.Equal("3.14", Functions.RealString(3.14159));
             Assert.Equal("2", Functions.RealString(2.0));
             Assert.Equal("180 degrees", Functions.AngleString(Math.PI));

@@ -24,6 +24,8 @@ namespace UIExecutable
         string cc = "";
         uint datasize = 1024;
         WebClient wcClient = new WebClient();
+        // FiDownloader is installed with the add-ins in the user's own roaming profile.
+        string sPathFiDownloader = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), @"Autodesk\Revit\Addins\2018\FiDownloader.exe");
 
 
         public MainWindow()
@@ -45,7 +47,7 @@ namespace UIExecutable
 
         private void Button_Click_1(object sender, RoutedEventArgs e)
         {
-            Process process = Process.Start(@"C:\Users\Cyverel\AppData\Roaming\Autodesk\Revit\Addins\2018\FiDownloader.exe", "http://notices-produits.fr/permalink/documents_6d17f080-8c46-4976-869e-d57baadf767b/0q9wayin8ujwo4yk1s6kjzd5ih");
+            Process process = Process.Start(sPathFiDownloader, "http://notices-produits.fr/permalink/documents_6d17f080-8c46-4976-869e-d57baadf767b/0q9wayin8ujwo4yk1s6kjzd5ih");
             process.WaitForExit();
             System.Windows.Forms.MessageBox.Show(process.ExitCode.ToString());
         }
@@ -79,10 +81,19 @@ namespace UIExecutable
                 Debug.WriteLine(s);
                 Debug.WriteLine("cookies length=" + (cookies == null ? 0 : cookies.Length));
 
+                datasize = 1024;
                 StringBuilder uri = new StringBuilder((int)datasize);
+                bool bCookie = InternetGetCookieEx(s, null, uri, ref datasize, INTERNET_COOKIE_HTTPONLY, IntPtr.Zero);
+                // Cookies too long for the buffer fail the call, which then sets datasize to the
+                // size they need: the call is made once more with a buffer of that size.
+                if (!bCookie && datasize > uri.Capacity)
+                {
+                    uri = new StringBuilder((int)datasize);
+                    bCookie = InternetGetCookieEx(s, null, uri, ref datasize, INTERNET_COOKIE_HTTPONLY, IntPtr.Zero);
+                }
 
                 //if try to get cookies succcede store in cc varaible else set cc empty
-                if (InternetGetCookieEx(s, null, uri, ref datasize, INTERNET_COOKIE_HTTPONLY, IntPtr.Zero) && uri.Length > 0)
+                if (bCookie && uri.Length > 0)
                 {
                     cc = uri.ToString();
                 }
@@ -92,12 +103,20 @@ namespace UIExecutable
                 }
 
                 System.Windows.Forms.MessageBox.Show(cc);
-                // FiDownloader reads the cookie from "FiCookie" in the temp folder.
-                StreamWriter sw = new StreamWriter(Path.Combine(Path.GetTempPath(), "FiCookie"));
-                sw.Write(cc);
-                sw.Close();
+                // FiDownloader reads the cookie from "FiCookie" in the temp folder. Without it
+                // FiDownloader is not started.
+                try
+                {
+                    using (StreamWriter sw = new StreamWriter(Path.Combine(Path.GetTempPath(), "FiCookie")))
+                        sw.Write(cc);
+                }
+                catch (Exception ex)
+                {
+                    System.Windows.Forms.MessageBox.Show(ex.Message);
+                    return;
+                }
 
-                Process process = Process.Start(@"C:\Users\Cyverel\AppData\Roaming\Autodesk\Revit\Addins\2018\FiDownloader.exe", u.AbsoluteUri);
+                Process process = Process.Start(sPathFiDownloader, u.AbsoluteUri);
                 process.WaitForExit();
                 System.Windows.Forms.MessageBox.Show(process.ExitCode.ToString());
 

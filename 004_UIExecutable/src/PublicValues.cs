@@ -39,9 +39,12 @@ namespace UIExecutable
           int fileSize = 261;
           WebClient webClient = new WebClient();
           DateTime startTime = DateTime.Now;
+          String tempFile = Path.GetTempFileName();
           // True JQuery file size is 0.26 Mb (261 kb) 
-          webClient.DownloadFile("http://ajax.googleapis.com/ajax/libs/jquery/1.8.3/jquery.js", Path.GetTempFileName());
+          webClient.DownloadFile("http://ajax.googleapis.com/ajax/libs/jquery/1.8.3/jquery.js", tempFile);
           DateTime endTime = DateTime.Now;
+          webClient.Dispose();
+          File.Delete(tempFile);
           speedArray[i] = Math.Round(fileSize / (endTime - startTime).TotalSeconds);
         }
         averageSpeed = speedArray.Average();
