@@ -27,12 +27,12 @@ namespace GarsaTia
         /// <summary>
         /// 1 foot = 304.8 mm, so FootToMm(1) = 304.8 and MmToFoot(304.8) = 1.
         /// </summary>
-        private const double _convertFootToMm = 304.79999999999995;
-        private const double _convertFootToMeter = 0.30479999999999996;
+        private const double _convertFootToMm = 12 * 25.4;
+        private const double _convertFootToMeter = 12 * 0.0254;
         /// <summary>
         /// This is 0.3048³, so CubicFootToCubicMeter(100) ≈ 2.83 m³.
         /// </summary>
-        private const double _convertCubicFootToCubicMeter = 0.02831684659199999;
+        private const double _convertCubicFootToCubicMeter = _convertFootToMeter * _convertFootToMeter * _convertFootToMeter;
         public static bool hasLicenceLevel2(bool ShowMsgDialog = true)
         {
             var licf = Environment.GetEnvironmentVariable("LICF");
