@@ -26,11 +26,11 @@ namespace FiDownloader
         {
             System.Random rndmess = new System.Random();
             // A random tag from 1 to 999 prefixes each entry. Two entries can share the same tag.
-            string smode = rndmess.Next(1, 1000).ToString();
+            string sTag = rndmess.Next(1, 1000).ToString();
 
-            string sMessage = System.DateTime.Now.ToString();
+            string sDate = System.DateTime.Now.ToString();
 
-            string sprefix = string.Format("[{0}]{1}:Message={2}", smode, sMessage, message);
+            string sprefix = string.Format("[{0}]{1}:Message={2}", sTag, sDate, message);
 
             System.Console.WriteLine(sprefix);
             System.Diagnostics.Debug.WriteLine(sprefix);
@@ -44,11 +44,11 @@ namespace FiDownloader
         public void Message(System.Exception ex, int level = 0)
         {
             System.Random rndmess = new System.Random();
-            string smode = rndmess.Next(1, 1000).ToString();
+            string sTag = rndmess.Next(1, 1000).ToString();
 
-            string sMessage = System.DateTime.Now.ToString();
+            string sDate = System.DateTime.Now.ToString();
 
-            string sprefix = string.Format("[{0}]{1}:Message={2}", smode, sMessage, ex.ToString());
+            string sprefix = string.Format("[{0}]{1}:Message={2}", sTag, sDate, ex.ToString());
 
             System.Console.WriteLine(ex.ToString());
             System.Diagnostics.Debug.WriteLine(ex.ToString());

@@ -22,7 +22,7 @@ namespace FiDownloader
             m_WindowsDownloder = windowDownloader;
 
             string fileName = GetFileNameFromURL(m_Url);
-            string fileName2 = GetFileNameFromURLWithoutExtnsion(m_Url);
+            string folderName = GetFileNameFromURLWithoutExtnsion(m_Url);
             // The ".FiZip" suffix keeps the downloaded file from being picked up by the later
             // "*.zip" search.
             m_sPathZipFile = Path.Combine(
@@ -31,7 +31,7 @@ namespace FiDownloader
 
             m_sPathExtractFolder = Path.Combine(
                                               Path.GetTempPath(),
-                                              fileName2);
+                                              folderName);
 
             // Both temp paths are registered for deletion before anything is written to them.
             PublicValues.WritePathToDelete(m_sPathZipFile);

@@ -45,9 +45,9 @@ namespace GarsaTia
         public static bool HasMaterialDesignInstalled(bool ShowMsgDialog = true)
         {
             var sPathFolderAssembly = AppDomain.CurrentDomain.BaseDirectory;
-            string Color = Path.Combine(sPathFolderAssembly, "MaterialDesignColors.dll");
-            string Theme = Path.Combine(sPathFolderAssembly, "MaterialDesignThemes.Wpf.dll");
-            if (!File.Exists(Color) || !File.Exists(Theme)) {
+            string sPathColors = Path.Combine(sPathFolderAssembly, "MaterialDesignColors.dll");
+            string sPathThemes = Path.Combine(sPathFolderAssembly, "MaterialDesignThemes.Wpf.dll");
+            if (!File.Exists(sPathColors) || !File.Exists(sPathThemes)) {
                 if (ShowMsgDialog)
                     FiTaskDialog.Show($"Impossible d’exécuter l’outil, fichiers manquants dans [{sPathFolderAssembly}]");
                 return false;
@@ -140,7 +140,7 @@ namespace GarsaTia
             double d = 0;
             try
             {
-                double[] double_array = new double[10];
+                double[] speedArray = new double[10];
                 // The result is KB per second. One download in 0.5 s gives 522. Each of the 10
                 // samples is rounded before averaging.
                 double size = 261;
@@ -156,11 +156,11 @@ namespace GarsaTia
                     var stop = DateTime.Now;
                     webClient.Dispose();
                     File.Delete(sTempFile);
-                    double_array[i] = Math.Round(size / (stop - start).TotalSeconds);
+                    speedArray[i] = Math.Round(size / (stop - start).TotalSeconds);
                 }
 
                 // d is only set after all 10 downloads succeed. Any failure returns 0.
-                d = double_array.Average();
+                d = speedArray.Average();
                 return d;
             }
             catch (Exception e)
@@ -313,7 +313,7 @@ namespace GarsaTia
 
                 // proc.Start runs on a separate thread, so the caller does not wait for the
                 // launch. A failed launch is reported from that thread.
-                Thread Stwn2 = new Thread(delegate ()
+                Thread launchThread = new Thread(delegate ()
                 {
                     try
                     {
@@ -324,7 +324,7 @@ namespace GarsaTia
                         FiLog.StaticMessage(e, 1);
                     }
                 });
-                Stwn2.Start();
+                launchThread.Start();
             }
             catch (Exception e)
             {

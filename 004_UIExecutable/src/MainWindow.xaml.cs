@@ -21,7 +21,7 @@ namespace UIExecutable
         static extern bool InternetGetCookieEx(string pchURL, string pchCookieName, StringBuilder pchCookieData, ref uint pcchCookieData, int dwFlags, IntPtr lpReserved);
 
 
-        string cc = "";
+        string sCookie = "";
         uint datasize = 1024;
         WebClient wcClient = new WebClient();
         // FiDownloader is installed with the add-ins in the user's own roaming profile.
@@ -82,33 +82,33 @@ namespace UIExecutable
                 Debug.WriteLine("cookies length=" + (cookies == null ? 0 : cookies.Length));
 
                 datasize = 1024;
-                StringBuilder uri = new StringBuilder((int)datasize);
-                bool bCookie = InternetGetCookieEx(s, null, uri, ref datasize, INTERNET_COOKIE_HTTPONLY, IntPtr.Zero);
+                StringBuilder cookieData = new StringBuilder((int)datasize);
+                bool bCookie = InternetGetCookieEx(s, null, cookieData, ref datasize, INTERNET_COOKIE_HTTPONLY, IntPtr.Zero);
                 // Cookies too long for the buffer fail the call, which then sets datasize to the
                 // size they need: the call is made once more with a buffer of that size.
-                if (!bCookie && datasize > uri.Capacity)
+                if (!bCookie && datasize > cookieData.Capacity)
                 {
-                    uri = new StringBuilder((int)datasize);
-                    bCookie = InternetGetCookieEx(s, null, uri, ref datasize, INTERNET_COOKIE_HTTPONLY, IntPtr.Zero);
+                    cookieData = new StringBuilder((int)datasize);
+                    bCookie = InternetGetCookieEx(s, null, cookieData, ref datasize, INTERNET_COOKIE_HTTPONLY, IntPtr.Zero);
                 }
 
-                //if try to get cookies succcede store in cc varaible else set cc empty
-                if (bCookie && uri.Length > 0)
+                //if try to get cookies succcede store in sCookie varaible else set sCookie empty
+                if (bCookie && cookieData.Length > 0)
                 {
-                    cc = uri.ToString();
+                    sCookie = cookieData.ToString();
                 }
                 else
                 {
-                    cc = "";
+                    sCookie = "";
                 }
 
-                System.Windows.Forms.MessageBox.Show(cc);
+                System.Windows.Forms.MessageBox.Show(sCookie);
                 // FiDownloader reads the cookie from "FiCookie" in the temp folder. Without it
                 // FiDownloader is not started.
                 try
                 {
                     using (StreamWriter sw = new StreamWriter(Path.Combine(Path.GetTempPath(), "FiCookie")))
-                        sw.Write(cc);
+                        sw.Write(sCookie);
                 }
                 catch (Exception ex)
                 {
