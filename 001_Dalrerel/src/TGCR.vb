@@ -24,7 +24,7 @@ Public Class TGCR
         End If
 
         'Initialisation de la Form
-        frmTGCR.txtDiametre.Text = kerReadParamaterDouble(rvtElt, "Diamètre", 304.8)
+        frmTGCR.txtDiametre.Text = kerReadParameterDouble(rvtElt, "Diamètre", 304.8)
         ListFamilyType(rvtDoc, GetType(Mechanical.DuctType))
         frmTGCR.cbListType.Items.Clear()
         For i As Integer = 0 To intListFamilyName - 1

@@ -5,7 +5,7 @@ Module modParameter
 
 #Region "Lecture et ecriture de parametres"
 
-    Public Function kerReadParamaterDouble(rvtEnt As Element, txtParam As String, dblUnite As Double) As Double
+    Public Function kerReadParameterDouble(rvtEnt As Element, txtParam As String, dblUnite As Double) As Double
         Dim rvtValeur As Double
 
         Try
@@ -18,7 +18,7 @@ Module modParameter
         Return rvtValeur
     End Function
 
-    Public Function kerReadParamaterString(rvtEnt As Element, txtParam As String) As String
+    Public Function kerReadParameterString(rvtEnt As Element, txtParam As String) As String
         Dim rvtValeur As String
 
         Try
@@ -31,7 +31,7 @@ Module modParameter
         Return rvtValeur
     End Function
 
-    Public Function kerReadParamaterDoubleType(rvtDoc As Document, rvtEnt As Element, txtParam As String, dblUnite As Double) As Double
+    Public Function kerReadParameterDoubleType(rvtDoc As Document, rvtEnt As Element, txtParam As String, dblUnite As Double) As Double
         Dim rvtValeur As Double
 
         Dim rvtElementType As Autodesk.Revit.DB.ElementId
@@ -51,7 +51,7 @@ Module modParameter
         Return rvtValeur
     End Function
 
-    Public Function kerReadParamaterStringType(rvtDoc As Document, rvtEnt As Element, txtParam As String) As String
+    Public Function kerReadParameterStringType(rvtDoc As Document, rvtEnt As Element, txtParam As String) As String
         Dim rvtValeur As String
 
         Dim rvtElementType As Autodesk.Revit.DB.ElementId

@@ -26,8 +26,8 @@ Module modUtils
         kerDebugMsg("Liste des éléments de la sélection")
         For Each e As Element In elems
             kerDebugMsg(e.Id.ToString & vbTab &
-                        kerReadParamaterString(e, "Commentaires") & vbTab &
-                        Str(kerReadParamaterDouble(e, "Diamètre", -1)) & vbTab &
+                        kerReadParameterString(e, "Commentaires") & vbTab &
+                        Str(kerReadParameterDouble(e, "Diamètre", -1)) & vbTab &
                         vbCrLf)
 
         Next

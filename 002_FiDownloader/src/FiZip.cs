@@ -22,7 +22,7 @@ namespace FiDownloader
             m_WindowsDownloder = windowDownloader;
 
             string fileName = GetFileNameFromURL(m_Url);
-            string folderName = GetFileNameFromURLWithoutExtnsion(m_Url);
+            string folderName = GetFileNameFromURLWithoutExtension(m_Url);
             // The ".FiZip" suffix keeps the downloaded file from being picked up by the later
             // "*.zip" search.
             m_sPathZipFile = Path.Combine(
@@ -223,7 +223,7 @@ namespace FiDownloader
             }
         }
 
-        private void UpdateTreeview(string sFodlerPath)
+        private void UpdateTreeview(string sFolderPath)
         {
            
             // This checks the member folder, not the parameter; the two are the same only because
@@ -231,7 +231,7 @@ namespace FiDownloader
             if (Directory.Exists(m_sPathExtractFolder) == false)
                   throw new System.Exception("Directory.Exists=false");
 
-            DirectoryInfo rootDirectory = new DirectoryInfo(sFodlerPath);
+            DirectoryInfo rootDirectory = new DirectoryInfo(sFolderPath);
 
             FileInfo[] allFiles = null;
 
@@ -282,7 +282,7 @@ namespace FiDownloader
 
                 m_WindowsDownloder.listView.Focus();
                 // Selecting the first item lets Insérer work without a click, since
-                // InserertSelectedElement needs a selection.
+                // InsertSelectedElement needs a selection.
                 m_WindowsDownloder.listView.Items[0].Selected = true;
 
             }
@@ -372,7 +372,7 @@ namespace FiDownloader
         /// This draws its own random number, so on a nameless URL the zip name and the folder name
         /// may not match.
         /// </summary>
-        private string GetFileNameFromURLWithoutExtnsion(Uri uri)
+        private string GetFileNameFromURLWithoutExtension(Uri uri)
         {
             string result = System.IO.Path.GetFileNameWithoutExtension(uri.LocalPath);
             if (string.IsNullOrEmpty(result))

@@ -43,7 +43,7 @@ namespace FiDownloader
             PublicValues.ExitAppli(FiExitCode.NORMAL_CLOSE);
         }
 
-        private void InserertSelectedElement()
+        private void InsertSelectedElement()
         {
             if (listView.SelectedItems.Count > 0)
             {
@@ -65,12 +65,12 @@ namespace FiDownloader
 
         private void btInserer_Click(object sender, RoutedEventArgs e)
         {
-            InserertSelectedElement();
+            InsertSelectedElement();
         }
 
         private void listView_DoubleClick(object sender, EventArgs e)
         {
-            InserertSelectedElement();
+            InsertSelectedElement();
         }
         public void DownloadCompleted(string TargetPath)
         {
