@@ -14,7 +14,7 @@ Module modKerFile
     '--------------------------------
     Public Function kerFileExist(ByVal fichier As String) As Boolean
 
-        Dim CheminEtNomDeFichier, s As String
+        Dim CheminEtNomDeFichier As String
 
         Try
             ' Dir accepts wildcards, so a pattern counts as existing when any file matches it; a
@@ -24,9 +24,7 @@ Module modKerFile
             Return False
         End Try
 
-        s = CheminEtNomDeFichier
-
-        If s = "" Then
+        If CheminEtNomDeFichier = "" Then
             'le fichier n'existe pas
             kerFileExist = False
         Else

@@ -5,7 +5,6 @@ Module modKerImage
     Public Function kerBitmapImage(ByVal imgWinForms As System.Drawing.Image) As BitmapImage
         Dim myMemory As System.IO.MemoryStream
         Dim myBitmapImage As New BitmapImage
-        Dim myImage As BitmapImage
 
         myBitmapImage.BeginInit()
 
@@ -16,9 +15,7 @@ Module modKerImage
         myBitmapImage.StreamSource = myMemory
         myBitmapImage.EndInit()
 
-        myImage = myBitmapImage
-
-        Return myImage
+        Return myBitmapImage
     End Function
 
 End Module

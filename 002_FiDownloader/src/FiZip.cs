@@ -271,7 +271,7 @@ namespace FiDownloader
                 // The image key is the display name, so two families with the same name share a
                 // key in the image list.
                 m_WindowsDownloder.imageListLargeFamille.Images.Add(fi.DisplayName, fi.Image);
-                var lsvi = m_WindowsDownloder.listView.Items.Add(fi);
+                m_WindowsDownloder.listView.Items.Add(fi);
             }
             
 

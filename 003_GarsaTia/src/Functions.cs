@@ -262,8 +262,7 @@ namespace GarsaTia
         public static Color GetColorFromString(string sColorCode)
         {
             // Accepts named colours or hex like "#FF0000". An unrecognised string throws here.
-            var color = (Color)ColorConverter.ConvertFromString(sColorCode);
-            return color;
+            return (Color)ColorConverter.ConvertFromString(sColorCode);
         }
         public static void GoToSiteWeb(string sLienVideo)
         {
