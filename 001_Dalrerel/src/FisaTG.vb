@@ -80,7 +80,7 @@ Public Class FisaTG
             ' The two offset fields start at 0 because no parameter read below fills them.
             frmFisaTG.txtDecalage1.Text = "0"
             frmFisaTG.txtDecalage2.Text = "0"
-            frmFisaTG.Text = "Gestion Gaine Excentrique - 2.17.07.08"
+            frmFisaTG.Text = "Gestion Gaine Excentrique - " & appVersion
 
             'Lecture du mode de Transformation
             '[CC, RC, RR]

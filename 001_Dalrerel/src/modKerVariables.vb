@@ -13,7 +13,7 @@ Module modKerVariables
     End Function
 
     Public Function kerVariablesAppVersion() As String
-        Return "2.17.07.08"
+        Return appVersion
     End Function
 #End Region
 
