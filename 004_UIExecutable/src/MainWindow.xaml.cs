@@ -22,7 +22,6 @@ namespace UIExecutable
 
 
         string sCookie = "";
-        uint datasize = 1024;
         WebClient wcClient = new WebClient();
         // FiDownloader is installed with the add-ins in the user's own roaming profile.
         string sPathFiDownloader = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), @"Autodesk\Revit\Addins\2018\FiDownloader.exe");
@@ -81,7 +80,7 @@ namespace UIExecutable
                 Debug.WriteLine(s);
                 Debug.WriteLine("cookies length=" + (cookies == null ? 0 : cookies.Length));
 
-                datasize = 1024;
+                uint datasize = 1024;
                 StringBuilder cookieData = new StringBuilder((int)datasize);
                 bool bCookie = InternetGetCookieEx(s, null, cookieData, ref datasize, INTERNET_COOKIE_HTTPONLY, IntPtr.Zero);
                 // Cookies too long for the buffer fail the call, which then sets datasize to the
